@@ -279,11 +279,11 @@ Public Class Login
                         vt_enabled = "X"
                     End If
 
-                    If Mid(edx1, 9, 1) Then
+                    If Mid(edx1, 8, 1) Then
                         sse = "X"
                     End If
 
-                    If Mid(edx1, 8, 1) Then
+                    If Mid(edx1, 7, 1) Then
                         sse2 = "X"
                     End If
 
@@ -321,7 +321,7 @@ Public Class Login
                     End If
 
                     If Mid(eax80000001, 6, 1) Then
-                        ssse3 = "X"
+                        nxd = "X"
                     End If
                     fase = 22
                     ' Values fill the columns purely by position, in the order they were added in
