@@ -4,6 +4,7 @@
 Public Class LoginTests
 
     Private Shared ReadOnly Port As String = If(Environment.GetEnvironmentVariable("VCENTER_PORT"), "8443")
+    Private Shared ReadOnly BrokenPort As String = If(Environment.GetEnvironmentVariable("VCENTER_BROKEN_PORT"), "8444")
 
     Private Shared Sub OnOwnThread(ByVal body As Action(Of Global.CPUinfo.My.MyProject.MyForms))
         Dim failure As Exception = Nothing
@@ -62,7 +63,7 @@ Public Class LoginTests
     <Fact>
     Public Sub HostWithoutCpuPackagesEndsInGettingInformationError()
         OnOwnThread(Sub(forms)
-                        LogIn(forms, "localhost", vcPort:=If(Environment.GetEnvironmentVariable("VCENTER_BROKEN_PORT"), "8444"))
+                        LogIn(forms, "localhost", vcPort:=BrokenPort)
                         Assert.Equal("Error! getting information, please report bug to author@mail.example", forms.Login.LoginStatus1.Text)
                         Assert.StartsWith(" fase :14", forms.Login.LoginStatus2.Text)
                         Assert.True(forms.Login.LoginButton.Enabled)

@@ -47,7 +47,7 @@ Module VCenter
                     Throw New Exception("The session is not authenticated.")
                 End If
                 Dim spec = request.Descendants(Vim + "propSet").First()
-                Dim all = spec.Element(Vim + "all") IsNot Nothing AndAlso CBool(spec.Element(Vim + "all").Value)
+                Dim all = If(CType(spec.Element(Vim + "all"), Boolean?), False)
                 Dim target = request.Descendants(Vim + "obj").First().Value
                 If spec.Element(Vim + "type").Value = "HostSystem" Then
                     Dim number = 0
