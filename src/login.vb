@@ -126,6 +126,7 @@ Public Class Login
 
         On Error GoTo errorcredentials
         UserSession = VCsession.Login(Root, USERNAME.Text, PASSWORD.Text, "en")
+        On Error GoTo errorprocesslist
         LoginStatus1.Text = "Logged in. Last Activity at " & UserSession.lastActiveTime
         LoginStatus2.Text = "Gathering information, please wait..."
 
@@ -138,8 +139,6 @@ Public Class Login
             debug.Visible = True
         End If
 
-
-        On Error GoTo errorprocesslist
 
         ' fase records the last step reached, and errorprocesslist shows it to tell where host
         ' processing failed.

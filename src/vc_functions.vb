@@ -158,7 +158,7 @@ Module vc_functions
 
 ErrorFinding:
         Login.LoginStatus2.Text = "Error in Find_Objects " & Err.Description
-        Login.LoginStatus2.Text = Login.LoginStatus1.Text & Err.Source
+        Login.LoginStatus2.Text = Login.LoginStatus2.Text & Err.Source
         Login.LoginButton.Enabled = True
     End Function
 
@@ -214,7 +214,7 @@ ErrorFinding:
 
 ErrorView:
         Login.LoginStatus2.Text = "Error in Function view_object " & Err.Description
-        Login.LoginStatus2.Text = Login.LoginStatus1.Text & Err.Source & " Fase: " & fasenr.ToString
+        Login.LoginStatus2.Text = Login.LoginStatus2.Text & Err.Source & " Fase: " & fasenr.ToString
         Login.LoginButton.Enabled = True
 
     End Function
