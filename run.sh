@@ -1,10 +1,9 @@
 #!/bin/bash
 # bash run.sh test: builds everything and runs the tests under Xvfb against the stand-in VirtualCenter.
-# bash run.sh start: builds everything, starts the stand-in VirtualCenter and the program.
+# bash run.sh start: builds the program and the stand-in, starts the stand-in VirtualCenter and the program.
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
-dotnet build tests/CPUinfo.Tests.vbproj -nologo -v q
 dotnet build stubs/vcenter/vcenter.vbproj -nologo -v q
 
 # The stand-in VirtualCenter (stubs/vcenter) serves https://localhost:PORT with a certificate made here
@@ -13,7 +12,7 @@ dotnet build stubs/vcenter/vcenter.vbproj -nologo -v q
 export XDG_CONFIG_HOME
 XDG_CONFIG_HOME=$(mktemp -d)
 pids=""
-trap 'kill $pids 2>/dev/null; rm -rf "$XDG_CONFIG_HOME"' EXIT
+trap 'kill $pids 2>/dev/null; wait; rm -rf "$XDG_CONFIG_HOME"' EXIT
 listener=$XDG_CONFIG_HOME/.mono/httplistener
 mkdir -p "$listener"
 openssl req -x509 -newkey rsa:2048 -nodes -days 2 -subj /CN=localhost -addext subjectAltName=DNS:localhost \
@@ -36,6 +35,7 @@ vcenter() {
 
 case "${1:-}" in
 test)
+    dotnet build tests/CPUinfo.Tests.vbproj -nologo -v q
     export VCENTER_PORT=8443
     export VCENTER_BROKEN_PORT=8444
     vcenter $VCENTER_PORT tests/inventory.xml
@@ -48,6 +48,7 @@ test)
     exit $status
     ;;
 start)
+    dotnet build src/CPUinfo.vbproj -nologo -v q
     vcenter 8443 stubs/vcenter/inventory.xml
     mono src/bin/Debug/net48/CPUinfo.exe
     ;;
