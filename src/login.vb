@@ -275,7 +275,7 @@ Public Class Login
                     ' character. The character is converted implicitly to Boolean: "1" is True and
                     ' "0" is False. Pointing at a colon raises a conversion error.
                     If Mid(eax1, 19, 1) Then
-                        vt_enabled = "X"
+                        ft = "X"
                     End If
 
                     If Mid(edx1, 8, 1) Then
@@ -287,16 +287,16 @@ Public Class Login
                     End If
 
                     If Mid(ecx1, 16, 1) Then
-                        vtx = "X"
+                        sse41 = "X"
                     End If
 
                     If Mid(eax80000001, 3, 1) Then
-                        cmpxchg16b = "X"
+                        vt_enabled = "X"
                     End If
 
 
                     If Mid(ecx1, 33, 1) Then
-                        sse41 = "X"
+                        vtx = "X"
                     End If
 
                     If Mid(ecx1, 39, 1) Then
@@ -304,28 +304,28 @@ Public Class Login
                     End If
 
                     If Mid(ecx1, 28, 1) Then
-                        ft = "X"
-                    End If
-
-                    If Mid(ecx1, 23, 1) Then
                         ssse3 = "X"
                     End If
 
+                    If Mid(ecx1, 23, 1) Then
+                        cmpxchg16b = "X"
+                    End If
+
                     If Mid(eax80000001, 14, 1) Then
-                        ffxsr = "X"
+                        nxd = "X"
                     End If
 
                     If Mid(eax80000001, 8, 1) Then
-                        rdtscp = "X"
+                        ffxsr = "X"
                     End If
 
                     If Mid(eax80000001, 6, 1) Then
-                        nxd = "X"
+                        rdtscp = "X"
                     End If
                     fase = 22
                     ' Values fill the columns purely by position, in the order they were added in
                     ' Form1_Load.
-                    overview.DataGrid.Rows.Add(HostName, hs.vendor, hs.model, cpus, pci(0).description, vt_enabled, cmpxchg16b, sse41, ffxsr, rdtscp, nxd, sse, sse2, sse3, ft, vtx, ssse3)
+                    overview.DataGrid.Rows.Add(HostName, hs.vendor, hs.model, cpus, pci(0).description, ft, vt_enabled, vtx, nxd, ffxsr, rdtscp, sse, sse2, sse3, ssse3, sse41, cmpxchg16b)
 
                 Else
                     fase = 23
