@@ -86,7 +86,7 @@ Public Class Login
         Dim cf As HostCpuIdInfo()
         Dim pci As HostCpuPackage()
         Dim level As String
-        Dim eax1, ebx1, ecx1, edx1, eax80000001 As String
+        Dim eax1, ebx1, ecx1, edx1, edx80000001 As String
         Dim ft, rdtscp, ffxsr, vtx, nxd, sse, sse2, sse3, ssse3 As String
         Dim sse41, cmpxchg16b As String
         Dim vt_enabled As String
@@ -240,7 +240,7 @@ Public Class Login
                     ' The all-zero defaults leave every feature unmarked when a level is absent.
                     ' Each string is 8 groups of 4 digits joined by colons, 39 characters in all.
                     ecx1 = "0000:0000:0000:0000:0000:0000:0000:0000"
-                    eax80000001 = "0000:0000:0000:0000:0000:0000:0000:0000"
+                    edx80000001 = "0000:0000:0000:0000:0000:0000:0000:0000"
                     edx1 = "0000:0000:0000:0000:0000:0000:0000:0000"
                     eax1 = "0000:0000:0000:0000:0000:0000:0000:0000"
                     level = ""
@@ -262,11 +262,10 @@ Public Class Login
                             eax1 = cf(i).eax
                         End If
                         fase = 20
-                        ' Only EDX of this level is kept, under the name eax80000001.
                         If cf(i).level = -2147483647 Then
                             fase = 21
                             level = level + "L2"
-                            eax80000001 = cf(i).edx
+                            edx80000001 = cf(i).edx
                         End If
                     Next
 
@@ -290,7 +289,7 @@ Public Class Login
                         sse41 = "X"
                     End If
 
-                    If Mid(eax80000001, 3, 1) Then
+                    If Mid(edx80000001, 3, 1) Then
                         vt_enabled = "X"
                     End If
 
@@ -311,15 +310,15 @@ Public Class Login
                         cmpxchg16b = "X"
                     End If
 
-                    If Mid(eax80000001, 14, 1) Then
+                    If Mid(edx80000001, 14, 1) Then
                         nxd = "X"
                     End If
 
-                    If Mid(eax80000001, 8, 1) Then
+                    If Mid(edx80000001, 8, 1) Then
                         ffxsr = "X"
                     End If
 
-                    If Mid(eax80000001, 6, 1) Then
+                    If Mid(edx80000001, 6, 1) Then
                         rdtscp = "X"
                     End If
                     fase = 22
