@@ -11,7 +11,7 @@ Public Class Login
         Return sslPolicyErrors = System.Net.Security.SslPolicyErrors.None
     End Function
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Login_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LoginStatus1.Text = ""
         LoginStatus2.Text = ""
         VCPort.Text = "443"
@@ -323,7 +323,7 @@ Public Class Login
                     End If
                     fase = 22
                     ' Values fill the columns purely by position, in the order they were added in
-                    ' Form1_Load.
+                    ' Login_Load.
                     overview.DataGrid.Rows.Add(HostName, hs.vendor, hs.model, cpus, pci(0).description, ft, vt_enabled, vtx, nxd, ffxsr, rdtscp, sse, sse2, sse3, ssse3, sse41, cmpxchg16b)
 
                 Else
