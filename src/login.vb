@@ -61,23 +61,18 @@ Public Class Login
         Dim Root As VimApi.ManagedObjectReference
         Dim ServContent As VimApi.ServiceContent
         Dim UserSession As VimApi.UserSession
-        Dim type As String
 
         Dim vcinfo As ObjectContent()
-        Dim vcobject As ObjectContent
         Dim VCArray As Array
         Dim dp As DynamicProperty
         Dim counter As Integer
 
-        Dim hardinfo As HostCapability
         Dim hi As HostHardwareInfo
-        Dim hcapablr As System.Array
 
         Dim gothost As Boolean
         Dim HostName As String
 
         Dim hs As HostSystemInfo
-        Dim VM As System.Array
 
 
 
@@ -85,8 +80,7 @@ Public Class Login
 
         Dim cf As HostCpuIdInfo()
         Dim pci As HostCpuPackage()
-        Dim level As String
-        Dim eax1, ebx1, ecx1, edx1, edx80000001 As String
+        Dim eax1, ecx1, edx1, edx80000001 As String
         Dim ft, rdtscp, ffxsr, vtx, nxd, sse, sse2, sse3, ssse3 As String
         Dim sse41, cmpxchg16b As String
         Dim vt_enabled As String
@@ -131,7 +125,6 @@ Public Class Login
         LoginStatus2.Text = "Gathering information, please wait..."
 
 
-        type = "host"
         LoginStatus1.Text = ObjectReference.Value + ObjectReference.type
         list = find_objects(VCsession, ObjectReference, "HostSystem")
 
@@ -163,7 +156,6 @@ Public Class Login
                 dp = New DynamicProperty
                 fase = 6
 
-                hardinfo = New HostCapability
                 hi = New HostHardwareInfo
                 hs = New HostSystemInfo
                 gothost = False
@@ -243,7 +235,6 @@ Public Class Login
                     edx80000001 = "0000:0000:0000:0000:0000:0000:0000:0000"
                     edx1 = "0000:0000:0000:0000:0000:0000:0000:0000"
                     eax1 = "0000:0000:0000:0000:0000:0000:0000:0000"
-                    level = ""
                     fase = 16
                     For i = 0 To cf.Length - 1
                         fase = 17
@@ -256,7 +247,6 @@ Public Class Login
                         ' If a level appears more than once, the last entry wins.
                         If cf(i).level = 1 Then
                             fase = 19
-                            level = level + "L1"
                             ecx1 = cf(i).ecx
                             edx1 = cf(i).edx
                             eax1 = cf(i).eax
@@ -264,7 +254,6 @@ Public Class Login
                         fase = 20
                         If cf(i).level = -2147483647 Then
                             fase = 21
-                            level = level + "L2"
                             edx80000001 = cf(i).edx
                         End If
                     Next

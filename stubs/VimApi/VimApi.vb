@@ -83,9 +83,6 @@ Namespace VimApi
         <XmlElement("objectSet")> Public objectSet() As ObjectSpec
     End Class
 
-    Public Class HostCapability
-    End Class
-
     Public Class HostHardwareInfo
         Public systemInfo As HostSystemInfo
         <XmlElement("cpuPkg")> Public cpuPkg() As HostCpuPackage
